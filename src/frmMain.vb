@@ -1,0 +1,91 @@
+Option Strict Off
+Option Explicit On
+Imports VB = Microsoft.VisualBasic
+Imports System.IO
+Imports System.Text
+Imports Microsoft.VisualBasic.Compatibility
+Friend Class frmMain
+    Inherits System.Windows.Forms.Form
+    Dim led1, led2, heater As Integer
+        Private Sub Command1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command1.Click
+        Dim found As Object
+        Dim v As Object
+        Dim i As Object
+        ' An empty Device means stopped, and Stop clears it so the next click searches again.
+        If Device = "" Then
+            v = 0
+            i = 0
+            found = FindUSB(i)
+            ' An empty string from FindUSB is treated as no sensor found.
+            If found = "" Then
+                lblDevice.Text = "動作停止中"
+            Else
+                Device = found
+                lblDevice.Text = "動作中"
+				Timer1.Enabled = True
+                SetHeater(Device, 0)
+				Command1.Text = "停止"
+            End If
+        Else
+            Timer1.Enabled = False
+            Device = ""
+            Command1.Text = "稼動"
+            lblDevice.Text = "動作停止中"
+
+        End If
+    End Sub
+    Private Sub Timer1_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Timer1.Tick
+        Dim result As Integer
+        Dim pd As Double
+        Dim pt As Double
+        Dim mins As Integer
+        Dim ps As String
+        Dim sw As String
+        Dim ssw As String
+        Dim sec As Integer
+
+        ' Both paths are read on every tick, so edits take effect on the next tick.
+        ssw = TextBox_sv.Text
+        sw = TextBox_sw.Text
+        result = GetTempHumidTrue(Device, pt, pd)
+        ps = ""
+        timn.Text = DateTime.Now.ToString("yyyyMMddHHmmss")
+        ' Any nonzero result shows N/A, and N/A is then written to the file too.
+        If result = 0 Then
+            lblTemp.Text = VB6.Format(pt, "##0.00℃")
+            lblHumid.Text = VB6.Format(pd, "##0.0％RH")
+        ' False overwrites, so this file only ever holds the latest line.
+        Dim objWriter = New System.IO.StreamWriter(ssw, false, System.Text.Encoding.Default)
+        objWriter.WriteLine(timn.Text & "," & lblTemp.Text & "," & lblHumid.Text)
+        objWriter.Close()  ' ファイルを閉じる
+
+        Else
+            lblTemp.Text = "N/A"
+            lblHumid.Text = "N/A"
+            Dim objWriter = New System.IO.StreamWriter(ssw, false, System.Text.Encoding.Default)
+            objWriter.WriteLine(timn.Text & "," & lblTemp.Text & "," & lblHumid.Text)
+            objWriter.Close()  ' ファイルを閉じる
+
+        End If
+        timm.Text = CStr(DateTime.Now.Minute)
+        mins = DateTime.Now.Minute Mod (10)
+        sec = DateTime.Now.Second Mod (60)
+        ' Logs only on a tick at second 0 of minutes 0, 10, 20 through 50.
+        If mins = 0 Then
+            If sec = 0 Then
+                Dim sw1 As StreamWriter
+
+                Dim er As Integer
+                sw1 = New StreamWriter(sw, True, System.Text.Encoding.Default)
+                er = 1
+                sw1.WriteLine(timn.Text & "," & lblTemp.Text & "," & lblHumid.Text)
+                sw1.Close()
+
+            End If
+        End If
+    End Sub
+	
+	Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+
+	End Sub
+End Class
