@@ -90,7 +90,8 @@ Public Class FrmMainTests
         Do Until DateTime.Now.Millisecond >= 500
             Threading.Thread.Sleep(1)
         Loop
-        Dim now = DateTime.Now.AddMilliseconds(-DateTime.Now.Millisecond)
+        Dim now = DateTime.Now
+        now = now.AddMilliseconds(-now.Millisecond)
         Dim tenth = now.AddMinutes(10 - now.Minute Mod 10).AddSeconds(-now.Second)
         Dim offset = CInt((tenth - now).TotalSeconds) - 3
         File.WriteAllText(Environment.GetEnvironmentVariable("FAKETIME_TIMESTAMP_FILE"), offset.ToString("+0;-0") & "s")
