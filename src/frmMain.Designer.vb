@@ -42,7 +42,7 @@
         '
         'Timer1
         '
-        Me.Timer1.Enabled = True
+        Me.Timer1.Enabled = False
         Me.Timer1.Interval = 1000
         '
         'Command1

@@ -7,6 +7,7 @@ Imports Microsoft.VisualBasic.Compatibility
 Friend Class frmMain
     Inherits System.Windows.Forms.Form
     Dim led1, led2, heater As Integer
+    Dim lastSec As Integer
         Private Sub Command1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command1.Click
         Dim found As Object
         Dim v As Object
@@ -51,38 +52,50 @@ Friend Class frmMain
         ps = ""
         timn.Text = DateTime.Now.ToString("yyyyMMddHHmmss")
         ' Any nonzero result shows N/A, and N/A is then written to the file too.
-        If result = 0 Then
-            lblTemp.Text = VB6.Format(pt, "##0.00℃")
-            lblHumid.Text = VB6.Format(pd, "##0.0％RH")
-        ' False overwrites, so this file only ever holds the latest line.
-        Dim objWriter = New System.IO.StreamWriter(ssw, false, System.Text.Encoding.Default)
-        objWriter.WriteLine(timn.Text & "," & lblTemp.Text & "," & lblHumid.Text)
-        objWriter.Close()  ' ファイルを閉じる
+        ' A path that cannot be written turns its box pink and the tick goes on; the next write tries again.
+        Try
+            If result = 0 Then
+                lblTemp.Text = VB6.Format(pt, "##0.00℃")
+                lblHumid.Text = VB6.Format(pd, "##0.0％RH")
+                ' False overwrites, so this file only ever holds the latest line.
+                Dim objWriter = New System.IO.StreamWriter(ssw, false, System.Text.Encoding.Default)
+                objWriter.WriteLine(timn.Text & "," & lblTemp.Text & "," & lblHumid.Text)
+                objWriter.Close()  ' ファイルを閉じる
 
-        Else
-            lblTemp.Text = "N/A"
-            lblHumid.Text = "N/A"
-            Dim objWriter = New System.IO.StreamWriter(ssw, false, System.Text.Encoding.Default)
-            objWriter.WriteLine(timn.Text & "," & lblTemp.Text & "," & lblHumid.Text)
-            objWriter.Close()  ' ファイルを閉じる
+            Else
+                lblTemp.Text = "N/A"
+                lblHumid.Text = "N/A"
+                Dim objWriter = New System.IO.StreamWriter(ssw, false, System.Text.Encoding.Default)
+                objWriter.WriteLine(timn.Text & "," & lblTemp.Text & "," & lblHumid.Text)
+                objWriter.Close()  ' ファイルを閉じる
 
-        End If
+            End If
+            TextBox_sv.BackColor = System.Drawing.SystemColors.Window
+        Catch
+            TextBox_sv.BackColor = System.Drawing.Color.Pink
+        End Try
         timm.Text = CStr(DateTime.Now.Minute)
         mins = DateTime.Now.Minute Mod (10)
         sec = DateTime.Now.Second Mod (60)
-        ' Logs only on a tick at second 0 of minutes 0, 10, 20 through 50.
+        ' Logs on the first tick of minutes 0, 10, 20 through 50: at second 0, or after it when a late tick passed over it.
         If mins = 0 Then
-            If sec = 0 Then
+            If sec = 0 Or sec < lastSec Then
                 Dim sw1 As StreamWriter
 
                 Dim er As Integer
-                sw1 = New StreamWriter(sw, True, System.Text.Encoding.Default)
-                er = 1
-                sw1.WriteLine(timn.Text & "," & lblTemp.Text & "," & lblHumid.Text)
-                sw1.Close()
+                Try
+                    sw1 = New StreamWriter(sw, True, System.Text.Encoding.Default)
+                    er = 1
+                    sw1.WriteLine(timn.Text & "," & lblTemp.Text & "," & lblHumid.Text)
+                    sw1.Close()
+                    TextBox_sw.BackColor = System.Drawing.SystemColors.Window
+                Catch
+                    TextBox_sw.BackColor = System.Drawing.Color.Pink
+                End Try
 
             End If
         End If
+        lastSec = sec
     End Sub
 	
 	Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
