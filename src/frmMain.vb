@@ -37,35 +37,35 @@ Friend Class frmMain
     End Sub
     Private Sub Timer1_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Timer1.Tick
         Dim result As Integer
-        Dim pd As Double
-        Dim pt As Double
+        Dim humidity As Double
+        Dim temperature As Double
         Dim mins As Integer
         Dim ps As String
-        Dim sw As String
-        Dim ssw As String
+        Dim logPath As String
+        Dim realtimePath As String
         Dim sec As Integer
 
         ' Both paths are read on every tick, so edits take effect on the next tick.
-        ssw = TextBox_sv.Text
-        sw = TextBox_sw.Text
-        result = GetTempHumidTrue(Device, pt, pd)
+        realtimePath = TextBox_sv.Text
+        logPath = TextBox_sw.Text
+        result = GetTempHumidTrue(Device, temperature, humidity)
         ps = ""
         timn.Text = DateTime.Now.ToString("yyyyMMddHHmmss")
         ' Any nonzero result shows N/A, and N/A is then written to the file too.
         ' A path that cannot be written turns its box pink and the tick goes on; the next write tries again.
         Try
             If result = 0 Then
-                lblTemp.Text = VB6.Format(pt, "##0.00℃")
-                lblHumid.Text = VB6.Format(pd, "##0.0％RH")
+                lblTemp.Text = VB6.Format(temperature, "##0.00℃")
+                lblHumid.Text = VB6.Format(humidity, "##0.0％RH")
                 ' False overwrites, so this file only ever holds the latest line.
-                Dim objWriter = New System.IO.StreamWriter(ssw, false, System.Text.Encoding.Default)
+                Dim objWriter = New System.IO.StreamWriter(realtimePath, false, System.Text.Encoding.Default)
                 objWriter.WriteLine(timn.Text & "," & lblTemp.Text & "," & lblHumid.Text)
                 objWriter.Close()  ' ファイルを閉じる
 
             Else
                 lblTemp.Text = "N/A"
                 lblHumid.Text = "N/A"
-                Dim objWriter = New System.IO.StreamWriter(ssw, false, System.Text.Encoding.Default)
+                Dim objWriter = New System.IO.StreamWriter(realtimePath, false, System.Text.Encoding.Default)
                 objWriter.WriteLine(timn.Text & "," & lblTemp.Text & "," & lblHumid.Text)
                 objWriter.Close()  ' ファイルを閉じる
 
@@ -80,14 +80,14 @@ Friend Class frmMain
         ' Logs on the first tick of minutes 0, 10, 20 through 50: at second 0, or after it when a late tick passed over it.
         If mins = 0 Then
             If sec = 0 Or sec < lastSec Then
-                Dim sw1 As StreamWriter
+                Dim logWriter As StreamWriter
 
                 Dim er As Integer
                 Try
-                    sw1 = New StreamWriter(sw, True, System.Text.Encoding.Default)
+                    logWriter = New StreamWriter(logPath, True, System.Text.Encoding.Default)
                     er = 1
-                    sw1.WriteLine(timn.Text & "," & lblTemp.Text & "," & lblHumid.Text)
-                    sw1.Close()
+                    logWriter.WriteLine(timn.Text & "," & lblTemp.Text & "," & lblHumid.Text)
+                    logWriter.Close()
                     TextBox_sw.BackColor = System.Drawing.SystemColors.Window
                 Catch
                     TextBox_sw.BackColor = System.Drawing.Color.Pink
