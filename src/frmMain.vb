@@ -10,11 +10,9 @@ Friend Class frmMain
     Dim lastSec As Integer
         Private Sub Command1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command1.Click
         Dim found As Object
-        Dim v As Object
         Dim i As Object
         ' An empty Device means stopped, and Stop clears it so the next click searches again.
         If Device = "" Then
-            v = 0
             i = 0
             found = FindUSB(i)
             ' An empty string from FindUSB is treated as no sensor found.
@@ -40,7 +38,6 @@ Friend Class frmMain
         Dim humidity As Double
         Dim temperature As Double
         Dim mins As Integer
-        Dim ps As String
         Dim logPath As String
         Dim realtimePath As String
         Dim sec As Integer
@@ -49,7 +46,6 @@ Friend Class frmMain
         realtimePath = TextBox_sv.Text
         logPath = TextBox_sw.Text
         result = GetTempHumidTrue(Device, temperature, humidity)
-        ps = ""
         timn.Text = DateTime.Now.ToString("yyyyMMddHHmmss")
         ' Any nonzero result shows N/A, and N/A is then written to the file too.
         ' A path that cannot be written turns its box pink and the tick goes on; the next write tries again.
@@ -76,16 +72,14 @@ Friend Class frmMain
         End Try
         timm.Text = CStr(DateTime.Now.Minute)
         mins = DateTime.Now.Minute Mod (10)
-        sec = DateTime.Now.Second Mod (60)
+        sec = DateTime.Now.Second
         ' Logs on the first tick of minutes 0, 10, 20 through 50: at second 0, or after it when a late tick passed over it.
         If mins = 0 Then
             If sec = 0 Or sec < lastSec Then
                 Dim logWriter As StreamWriter
 
-                Dim er As Integer
                 Try
                     logWriter = New StreamWriter(logPath, True, System.Text.Encoding.Default)
-                    er = 1
                     logWriter.WriteLine(timn.Text & "," & lblTemp.Text & "," & lblHumid.Text)
                     logWriter.Close()
                     TextBox_sw.BackColor = System.Drawing.SystemColors.Window
